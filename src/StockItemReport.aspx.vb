@@ -73,7 +73,7 @@ Partial Class Indent_StockItemReport
                 RptrStoreRequestTable.DataSource = _dt
                 RptrStoreRequestTable.DataBind()
             Else
-                RptrStoreRequestTable.DataSource = Nothing
+                RptrStoreRequestTable.DataSource = _dt
                 RptrStoreRequestTable.DataBind()
             End If
         Catch ex As Exception
@@ -216,6 +216,7 @@ Partial Class Indent_StockItemReport
             Response.Write("<td style='text-align: left;'>" + "Date Time :</td>")
             Response.Write("<td colspan='3' style='text-align: Left;'>" + Format(Date.Now, "MMM d yyyy dddd HH:mm:ss") + "</td>")
             HttpContext.Current.ApplicationInstance.CompleteRequest()
+            Response.End()
         Catch ex As Exception
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try

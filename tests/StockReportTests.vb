@@ -35,4 +35,62 @@ Public Class StockReportTests
         Assert.Contains("ShowError('Warning','Item Already Added.');", page.Add("ORS").Add("ORS").Html)
         Assert.Contains("ShowError('Warning','Item Already Listed');", page.Press("btnAdd", "chkAll", "on", "hdnFooterItCode", "AMX250").Html)
     End Sub
+
+    <Fact> Sub ViewsChosenItemsThenAllAndRatesOnlyWithTheRight()
+        Dim page As Browser = Browser.SignIn("ADMIN").Press("btnView")
+        Assert.Empty(StockRows(page))
+        Assert.Contains("No stock found", page.Html)
+        page.Add("PCM500").Add("ORS").Press("btnView")
+        Assert.Equal({"ORS/O1", "PCM500/P1", "PCM500/P2"}, StockRows(page))
+        Assert.Contains(">80.500</td>", page.Html)
+        Assert.Contains(">0.55</td>", page.Html)
+        Assert.Equal({"AMX250/A1", "ORS/O1", "PCM500/P1", "PCM500/P2"}, StockRows(page.Press("btnView", "chkAll", "on")))
+        Assert.DoesNotContain("hdnItCode", page.Html)
+        Dim clerk As Browser = Browser.SignIn("CLERK").Press("btnView", "chkAll", "on")
+        Assert.Equal(4, StockRows(clerk).Length)
+        Assert.DoesNotContain("Rate", clerk.Html)
+        Assert.DoesNotContain(">0.55</td>", clerk.Html)
+    End Sub
+
+    <Fact> Sub ClearEmptiesTheTable()
+        Dim page As Browser = Browser.SignIn("ADMIN").Add("PCM500")
+        Assert.Equal(2, StockRows(page).Length)
+        Assert.Empty(StockRows(page.Press("Button1")))
+    End Sub
+
+    Shared Sub AssertExport(ByVal button As String, ByVal fileName As String)
+        Dim empty As Browser = Browser.SignIn("ADMIN").Press(button)
+        Assert.Null(empty.Headers("content-disposition"))
+        Assert.Contains("ShowError('Warning','Select any item');", empty.Html)
+        Dim file As Browser = Browser.SignIn("ADMIN").Add("AMX250").Press(button)
+        Assert.Equal("attachment;filename=" & fileName, file.Headers("content-disposition"))
+        Assert.StartsWith("<center><span style='color:Purple'><b>City Hospital</b><br/>12 Main Road<br />0400 123 456</span>", file.Html)
+        Assert.Contains("<b>Item Stock</b>  (Outlet : Main Store )", file.Html)
+        Assert.Equal({"AMX250/A1"}, StockRows(file))
+        Assert.Contains(">2.10</td>", file.Html)
+        Assert.Matches("Printed User :</td><td [^>]*>ADMIN Name </td><td [^>]*>Date Time :</td><td [^>]*>\w+ \d+ \d{4} \w+ [\d:]+</td>$", file.Html)
+        Dim clerk As Browser = Browser.SignIn("CLERK").Add("AMX250").Press(button)
+        Assert.Equal({"AMX250/A1"}, StockRows(clerk))
+        Assert.DoesNotContain("Rate", clerk.Html)
+        Assert.DoesNotContain(">2.10</td>", clerk.Html)
+    End Sub
+
+    <Fact> Sub ExportsToExcel()
+        AssertExport("imgbtn_excel", "ItemStock.xls")
+    End Sub
+
+    <Fact> Sub ExportsToWord()
+        AssertExport("btnWord", "ItemStock.doc")
+    End Sub
+
+    <Fact> Sub PrintsTheSavedItems()
+        For Each user As String In {"ADMIN", "CLERK"}
+            Dim page As Browser = Browser.SignIn(user).Add("ORS").Press("btnPrint1")
+            Assert.Contains("$('#imgbtn_print').click();", page.Html)
+            page.Open("/Indent/StockPrint.aspx?code=" & page.Field("hdnCode") & "&all=" & page.Field("hdnAll"))
+            Assert.Contains("<body onload=""window.print()"">", page.Html)
+            Assert.Contains("<td>ORS</td><td>ORS</td><td>ORS sachet</td><td>O1</td>", page.Html)
+            Assert.Equal(user = "ADMIN", page.Html.Contains("<td>0.8</td>"))
+        Next
+    End Sub
 End Class
