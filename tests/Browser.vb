@@ -53,7 +53,8 @@ Public Class Browser
             End If
         Next
         For i As Integer = 0 To changes.Length - 1 Step 2
-            Dim name As String = If(fields.Keys.FirstOrDefault(Function(key) key.EndsWith(changes(i))), changes(i))
+            Dim ending As String = changes(i)
+            Dim name As String = If(fields.Keys.FirstOrDefault(Function(key) key.EndsWith(ending)), ending)
             fields(name) = changes(i + 1)
         Next
         Return Open(Url.AbsolutePath, String.Join("&", From f In fields Where f.Value IsNot Nothing Select f.Key & "=" & WebUtility.UrlEncode(f.Value)))
