@@ -174,6 +174,7 @@ Partial Class Indent_StockItemReport
             Response.Write("<td colspan='3' style='text-align: Left;'>" + Format(Date.Now, "MMM d yyyy dddd HH:mm:ss") + "</td>")
             HttpContext.Current.ApplicationInstance.CompleteRequest()
             Response.End()
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -206,7 +207,7 @@ Partial Class Indent_StockItemReport
             Response.Write("<span style='color:Maroon'><b>Item Stock</b>  (Outlet : " & HttpContext.Current.Session("IndentOutletName") & " )<br /></span><br>")
             Response.Charset = ""
             Response.Cache.SetCacheability(HttpCacheability.NoCache)
-            Response.ContentType = "application/vnd.ms-excel"
+            Response.ContentType = "application/msword"
             Me.EnableViewState = False
             Response.Output.Write(sw.ToString())
 
@@ -217,6 +218,7 @@ Partial Class Indent_StockItemReport
             Response.Write("<td colspan='3' style='text-align: Left;'>" + Format(Date.Now, "MMM d yyyy dddd HH:mm:ss") + "</td>")
             HttpContext.Current.ApplicationInstance.CompleteRequest()
             Response.End()
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
