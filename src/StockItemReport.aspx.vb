@@ -37,7 +37,7 @@ Partial Class Indent_StockItemReport
         If QtyDecimal = 0 Then
             QtyDecimal = 2
         End If
-        Dim dtRights As DataTable = New Cylaza.Sysatro.CAS.Domain.MenuBLL().GetUserMenuData(CType(Session("HoCode"), String), CType(Session("UserCode"), String), CType(Session("UserName"), String), "IT", "S", "")
+        Dim dtRights As DataTable = New Cylaza.Sysatro.CAS.Domain.MenuBLL().GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "IT", "S", "")
         Dim drRights() As DataRow = dtRights.Select("CMENU_UNIQUEID='REP_SHOW_RATE'")
         If drRights.Length > 0 Then
             RightsCount = True
@@ -141,7 +141,6 @@ Partial Class Indent_StockItemReport
         Dim ds As New DataTable
         Dim objGenFunction As GenFunction
         Dim ObjBillBll As New InsuranceBLL
-        Dim fname As String = ""
         Dim sb As New StringBuilder
         Dim sw As New StringWriter(sb)
         Dim hw As New HtmlTextWriter(sw)
@@ -151,9 +150,6 @@ Partial Class Indent_StockItemReport
                 objGenFunction.RunScript(Me, "ShowError('Warning','Select any item');$('#RptCatgory_ChkMarkall').focus();", True)
                 Exit Sub
             End If
-            fname = hdn_value.Value
-            Dim Literal As New Literal
-            Literal.Text = hdn_value.Value
             RptrStoreRequestTable.RenderControl(hw)
             Response.AppendHeader("content-disposition", "attachment;filename=ItemStock.xls")
             ds = ObjBillBll.GetHospitalDetails()
@@ -185,7 +181,6 @@ Partial Class Indent_StockItemReport
         Dim ds As New DataTable
         Dim objGenFunction As GenFunction
         Dim ObjBillBll As New InsuranceBLL
-        Dim fname As String = ""
         Dim sb As New StringBuilder
         Dim sw As New StringWriter(sb)
         Dim hw As New HtmlTextWriter(sw)
@@ -195,9 +190,6 @@ Partial Class Indent_StockItemReport
                 objGenFunction.RunScript(Me, "ShowError('Warning','Select any item');$('#RptCatgory_ChkMarkall').focus();", True)
                 Exit Sub
             End If
-            fname = hdn_value.Value
-            Dim Literal As New Literal
-            Literal.Text = hdn_value.Value
             RptrStoreRequestTable.RenderControl(hw)
             Response.AppendHeader("content-disposition", "attachment;filename=ItemStock.doc")
             ds = ObjBillBll.GetHospitalDetails()
@@ -302,7 +294,6 @@ Partial Class Indent_StockItemReport
 
                     End If
                 Case "DeselectRow"
-                    Dim rptcatg As Repeater = RptCatgory
                     dt.Clear()
                     If RptCatgory.Items.Count > 0 Then
                         For i As Integer = 0 To RptCatgory.Items.Count - 1
@@ -326,7 +317,6 @@ Partial Class Indent_StockItemReport
 
                         Next
                     End If
-                    rptcatg = Nothing
                     dt.AcceptChanges()
                     RptCatgory.DataSource = dt
                     RptCatgory.DataBind()
