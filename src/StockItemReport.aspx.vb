@@ -69,13 +69,8 @@ Partial Class Indent_StockItemReport
             _dt = GetData()
 
 
-            If Not IsNothing(_dt) AndAlso _dt.Rows.Count > 0 Then
-                RptrStoreRequestTable.DataSource = _dt
-                RptrStoreRequestTable.DataBind()
-            Else
-                RptrStoreRequestTable.DataSource = _dt
-                RptrStoreRequestTable.DataBind()
-            End If
+            RptrStoreRequestTable.DataSource = _dt
+            RptrStoreRequestTable.DataBind()
         Catch ex As Exception
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try

@@ -15,7 +15,6 @@
         <input type="hidden" id="hdnRights" runat="server" />
         <input type="hidden" id="hdnCode" runat="server" />
         <input type="hidden" id="hdnAll" runat="server" />
-        <input type="hidden" id="hdn_value" runat="server" />
         <h3>Item Stock</h3>
         <asp:CheckBox ID="chkAll" runat="server" Text="All" />
         <asp:Repeater ID="RptCatgory" runat="server">
